@@ -842,4 +842,82 @@ Module modMain
 
     End Function
 
+    ''' <summary>
+    ''' Decodes an .art file: raw 16-bit RGB565 pixels, low byte first, rows top to bottom. The width
+    ''' is the file name's entry in width.txt beside the program, the height follows from the byte
+    ''' count. Returns Nothing when width.txt has no entry. blnTransparent makes white pixels
+    ''' transparent, the reverse of returnRAWData; blnStatus writes the size into the file's row.
+    ''' </summary>
+    Public Function returnARTImage(ByVal strFile As String, ByVal blnTransparent As Boolean, ByVal blnStatus As Boolean) As Bitmap
+
+        Dim strName As String = Mid(strFile, InStrRev(Replace(strFile, "/", "\"), "\") + 1)
+        Dim intWidth As Integer = 0
+
+        For Each strLine As String In IO.File.ReadAllLines(Application.StartupPath & "\width.txt")
+            Dim strItems As String() = Split(strLine, "=")
+            If strItems.Length > 1 AndAlso LCase(Trim(strItems(0))) = LCase(strName) Then intWidth = Val(strItems(1))
+        Next
+        If intWidth = 0 Then Return Nothing
+
+        Dim bytData As Byte() = My.Computer.FileSystem.ReadAllBytes(strFile)
+        Dim intHeight As Integer = bytData.Length \ (intWidth * 2)
+        Dim bmp As New Bitmap(intWidth, intHeight)
+        Dim intPixel As Integer
+
+        For y As Integer = 0 To intHeight - 1
+            For x As Integer = 0 To intWidth - 1
+                intPixel = bytData((y * intWidth + x) * 2) Or (CInt(bytData((y * intWidth + x) * 2 + 1)) << 8)
+                bmp.SetPixel(x, y, Color.FromArgb(((intPixel >> 11) And 31) * 255 \ 31, ((intPixel >> 5) And 63) * 255 \ 63, (intPixel And 31) * 255 \ 31))
+            Next
+        Next
+        If blnTransparent Then bmp.MakeTransparent(Color.White)
+        If blnStatus Then writeStatus("Size: " & intWidth & "x" & intHeight, strFile, intWidth, intHeight)
+
+        Return bmp
+
+    End Function
+
+    ''' <summary>
+    ''' Encodes a picture as .art data, the reverse of returnARTImage. With blnTransp, transparent
+    ''' pixels are written as white.
+    ''' </summary>
+    Public Function returnRAWData(ByVal bmp As Bitmap, ByVal blnTransp As Boolean) As Byte()
+
+        Dim bytData(bmp.Width * bmp.Height * 2 - 1) As Byte
+        Dim colPixel As Color
+        Dim intPixel As Integer
+
+        For y As Integer = 0 To bmp.Height - 1
+            For x As Integer = 0 To bmp.Width - 1
+                colPixel = bmp.GetPixel(x, y)
+                If blnTransp And colPixel.A = 0 Then colPixel = Color.White
+                intPixel = ((CInt(colPixel.R) >> 3) << 11) Or ((CInt(colPixel.G) >> 2) << 5) Or (CInt(colPixel.B) >> 3)
+                bytData((y * bmp.Width + x) * 2) = intPixel And 255
+                bytData((y * bmp.Width + x) * 2 + 1) = intPixel >> 8
+            Next
+        Next
+
+        Return bytData
+
+    End Function
+
+    ''' <summary>
+    ''' Writes a status and the picture size into the row of strFile in the picture grid, or into
+    ''' the selected row when strFile is empty, and shows the status under the preview.
+    ''' </summary>
+    Public Sub writeStatus(ByVal strStatus As String, ByVal strFile As String, ByVal intWidth As Integer, ByVal intHeight As Integer)
+
+        With frmIcons.dgrFiles
+            Dim intRow As Integer = .SelectedCells.Item(0).RowIndex
+            For Each rowFile As DataGridViewRow In .Rows
+                If Len(strFile) > 0 And rowFile.Cells(1).Value = strFile Then intRow = rowFile.Index
+            Next
+            .Item(2, intRow).Value = strStatus
+            .Item(4, intRow).Value = intWidth
+            .Item(5, intRow).Value = intHeight
+        End With
+        frmIcons.lblStatus.Text = strStatus
+
+    End Sub
+
 End Module
