@@ -329,7 +329,7 @@ Module modMain
             frmConfig.cboFiles.Items.Clear()
             frmConfig.cboFiles.Refresh()
             For Each objFile As System.IO.FileInfo In objFiles
-                frmConfig.cboFiles.Items.Add(objFile)
+                frmConfig.cboFiles.Items.Add(objFile.Name)
             Next
             With frmConfig.dgrConfig
                 .DataSource = New DataTable

@@ -1,0 +1,41 @@
+''' <summary>Job 1, start, and job 21, end.</summary>
+Module StartTests
+
+    Public Sub DisclaimerOkOpensConfigurationScreen()
+        Answer(Press("OK"))
+        frmMain.Show()
+        Application.DoEvents()
+
+        Check(Messages(0).Contains("To accept these conditions"), "the disclaimer came first")
+        Check(frmMain.Visible, "main window shown")
+        Check(frmMain.btnCat1.Checked And Not frmMain.btnCat2.Checked, "Configuration selected")
+        Check(frmConfig.Visible And frmMain.tblMain.Controls.Contains(frmConfig), "Configuration screen shown in the main window")
+        Dim strMenus As String = ""
+        For Each mnuItem As ToolStripItem In frmMain.mnuMain.Items
+            strMenus &= mnuItem.Text & "|"
+        Next
+        Same("&File|Firmware|Configuration options|Image options|?|", strMenus, "menus")
+    End Sub
+
+    ''' <summary>The runner started again as the program: Cancel at the disclaimer, and File > End.</summary>
+    Public Sub CancelAndEndStopTheProgram()
+        For Each strMode As String In {"cancel", "end"}
+            Dim proRun As Process = Process.Start(New ProcessStartInfo("mono", """" & Application.ExecutablePath & """ " & strMode) With {.UseShellExecute = False})
+            Check(proRun.WaitForExit(60000), strMode & " did not end the program")
+            Same(0, proRun.ExitCode, strMode & " exit code")
+        Next
+    End Sub
+
+    ''' <summary>Starts the program as My.Application does and ends it by Cancel or File > End.</summary>
+    Public Function RunProgram(ByVal strMode As String) As Integer
+        If strMode = "cancel" Then
+            Answer(Press("Cancel"))
+        Else
+            Answer(Press("OK"))
+            AddHandler frmMain.Shown, Sub() frmMain.mnuEnd.PerformClick()
+        End If
+        My.Application.Run(New String() {})
+        Return 3
+    End Function
+
+End Module
