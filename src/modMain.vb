@@ -35,12 +35,14 @@ Module modMain
             .TopLevel = False
             .FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
             objTarget.Controls.Add(frmSrc)
+            ' The old form is hidden first, so the table never lays out two forms at once (under
+            ' Mono, showing a form that the table had squeezed to no height never ends).
+            frmTemp.Hide()
             .Show()
             .BringToFront()
             .Refresh()
         End With
 
-        frmTemp.Hide()
         frmTemp = frmSrc
 
         frmMain.Cursor = Cursors.Default

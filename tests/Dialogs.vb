@@ -78,4 +78,29 @@ Module Dialogs
                End Sub
     End Function
 
+    ''' <summary>The colour that PickColour chose last.</summary>
+    Public PickedColour As Color
+
+    ''' <summary>Clicks a colour swatch of the colour dialog that differs from the shown colour, then OK.</summary>
+    Public Function PickColour() As Action(Of Form)
+        Return Sub(frm)
+                   Dim colShown As Color = CType(FindControl(frm, "Panel"), Panel).BackColor
+                   Dim ctlSwatch As Control = Nothing
+                   Dim stkControls As New Stack(Of Control)(New Control() {frm})
+                   Do While stkControls.Count > 0
+                       Dim ctl As Control = stkControls.Pop()
+                       For Each ctlChild As Control In ctl.Controls
+                           stkControls.Push(ctlChild)
+                       Next
+                       If ctl.GetType().Name = "SmallColorControl" AndAlso ctlSwatch Is Nothing Then
+                           Dim colSwatch As Color = ctl.GetType().GetProperty("InternalColor").GetValue(ctl)
+                           If colSwatch.ToArgb() <> colShown.ToArgb() And colSwatch.R <> colSwatch.G Then ctlSwatch = ctl : PickedColour = colSwatch
+                       End If
+                   Loop
+                   ctlSwatch.GetType().GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctlSwatch, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)})
+                   ctlSwatch.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctlSwatch, New Object() {EventArgs.Empty})
+                   Press("OK")(frm)
+               End Sub
+    End Function
+
 End Module
