@@ -42,6 +42,9 @@ Public Class frmConfig
                             .AllowFullOpen = True
                             .ShowDialog()
                         End With
+                        ' Closes the cell editor that the double-click opened, so that it does not
+                        ' write the old value back over the chosen colour.
+                        .EndEdit()
 
                         ' Each channel is padded to two hex digits behind a fixed "00", so red 5,
                         ' green 255, blue 16 is stored as "0005FF10".

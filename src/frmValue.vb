@@ -6,6 +6,9 @@ Public Class frmValue
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         With frmConfig.dgrConfig
+            ' The double-click may have opened the cell's own editor; it is closed first so that it
+            ' does not write the old text back over the new one.
+            .EndEdit()
             If txtValue.Text <> .Item(1, .CurrentCellAddress.Y).Value Then
                 .Item(2, .CurrentCellAddress.Y).Value = ShowHexOrAscii(txtValue.Text, True)
                 .Item(1, .CurrentCellAddress.Y).Value = txtValue.Text
