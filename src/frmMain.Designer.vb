@@ -102,6 +102,8 @@ Partial Class frmMain
         '
         Me.tstrCMain.TopToolStripPanel.Controls.Add(Me.mnuMain)
         Me.tstrCMain.TopToolStripPanel.Controls.Add(Me.tstrMain)
+        'Room for both rows, the menu (24) and the toolbar (25): Mono sizes the panel for one row only.
+        Me.tstrCMain.TopToolStripPanel.MinimumSize = New System.Drawing.Size(0, 49)
         '
         'sbrMain
         '

@@ -13,7 +13,9 @@ Module ConfigTests
     End Sub
 
     Private Sub DoubleClickRow(ByVal intRow As Integer)
-        frmConfig.dgrConfig.CurrentCell = frmConfig.dgrConfig.Item(0, intRow)
+        ' A double-click also opens the value cell's own editor.
+        frmConfig.dgrConfig.CurrentCell = frmConfig.dgrConfig.Item(1, intRow)
+        frmConfig.dgrConfig.BeginEdit(False)
         GetType(frmConfig).GetMethod("dgrConfig_CellMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmConfig, _
             New Object() {frmConfig.dgrConfig, New DataGridViewCellMouseEventArgs(0, intRow, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))})
     End Sub

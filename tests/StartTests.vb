@@ -8,6 +8,7 @@ Module StartTests
 
         Check(Messages(0).Contains("To accept these conditions"), "the disclaimer came first")
         Check(frmMain.Visible, "main window shown")
+        Check(frmMain.tstrMain.Bottom <= frmMain.tstrCMain.TopToolStripPanel.Height, "toolbar shown below the menu")
         Check(frmMain.btnCat1.Checked And Not frmMain.btnCat2.Checked, "Configuration selected")
         Check(frmConfig.Visible And frmMain.tblMain.Controls.Contains(frmConfig), "Configuration screen shown in the main window")
         Dim strMenus As String = ""
