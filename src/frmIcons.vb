@@ -34,7 +34,8 @@ Public Class frmIcons
         loadPicture()
     End Sub
     Private Sub dgrFiles_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgrFiles.SelectionChanged
-        loadPicture()
+        ' Mono also raises this event while the old row is unselected and none is selected yet.
+        If dgrFiles.SelectedRows.Count > 0 Then loadPicture()
     End Sub
     Private Sub loadPicture()
         ' Column 6 holds the own picture's short name. A non-empty value enables saving that

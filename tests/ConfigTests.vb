@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Linq
 
 ''' <summary>Jobs 4 to 8 and 22: the Configuration screen, and the rules that it rests on.</summary>
 Module ConfigTests

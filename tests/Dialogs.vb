@@ -10,6 +10,7 @@ Module Dialogs
     Private ReadOnly mActions As New Queue(Of Action(Of Form))
     Private WithEvents mTimer As New Timer With {.Interval = 100}
     Private mIdle As Integer
+    Private ReadOnly mAnswered As New HashSet(Of Form)
     ''' <summary>Texts of the message boxes answered so far.</summary>
     Public ReadOnly Messages As New List(Of String)
 
@@ -29,6 +30,7 @@ Module Dialogs
     Public Sub Clear()
         mActions.Clear()
         Messages.Clear()
+        mAnswered.Clear()
     End Sub
 
     Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
@@ -45,9 +47,11 @@ Module Dialogs
                     If mIdle < 30 Then Exit Sub
                     Messages.Add("unanswered: " & frm.Text & " " & If(fldText IsNot Nothing, fldText.GetValue(frm), ""))
                     frm.Close()
-                Else
+                ElseIf Not mAnswered.Contains(frm) Then
+                    ' Run after this tick returns, so that a dialog the answer opens is answered too.
                     If fldText IsNot Nothing Then Messages.Add(fldText.GetValue(frm))
-                    mActions.Dequeue()(frm)
+                    mAnswered.Add(frm)
+                    frm.BeginInvoke(mActions.Dequeue(), frm)
                 End If
                 mIdle = 0
                 Exit Sub

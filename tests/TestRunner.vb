@@ -28,6 +28,7 @@ Module TestRunner
                 Clean()
                 Try
                     subTest.Invoke(Nothing, Nothing)
+                    If Messages.Exists(Function(m) m.StartsWith("unanswered")) Then Throw New Exception(Messages.Find(Function(m) m.StartsWith("unanswered")))
                     If Dialogs.Pending > 0 Then Throw New Exception(Dialogs.Pending & " expected dialog(s) did not open")
                     intPassed += 1
                     Console.WriteLine("PASS " & typ.Name & "." & subTest.Name)
