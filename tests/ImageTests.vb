@@ -186,8 +186,9 @@ Module ImageTests
         Check(Messages.Last().Contains("Skipped files because of missing entry in width.txt: 1"), Messages.Last())
         Check(IO.File.Exists(Here & "/SAMPLE_01/data/img/extra.png.no_width_in_txt"), "marker for the skipped picture")
         Check(Not IO.File.Exists(Here & "/SAMPLE_01/data/img/logo.png.no_width_in_txt"), "no marker for a converted picture")
-        For Each strJunk As String In IO.Directory.GetFiles(Here & "/..", "net48\*")
-            IO.File.Delete(strJunk)
+        ' Under Mono, GDI+ saves the converted pictures under their backslash names beside the folder.
+        For Each strJunk As String In IO.Directory.GetFiles(Here & "/..")
+            If IO.Path.GetFileName(strJunk).StartsWith(IO.Path.GetFileName(Here) & "\") Then IO.File.Delete(strJunk)
         Next
     End Sub
 

@@ -39,4 +39,15 @@ Module StartTests
         Return 3
     End Function
 
+    ''' <summary>Job 19.</summary>
+    Public Sub AboutShowsVersionAndGivesTheMainWindowBack()
+        frmMain.mnuAbout.PerformClick()
+        Check(frmAbout.Visible And Not frmMain.Enabled, "About shown over a disabled main window")
+        Same(Application.ProductVersion, frmAbout.lblVersionV.Text, "version")
+        Same(Format(IO.File.GetLastWriteTime(Application.ExecutablePath), "MMM yyyy"), frmAbout.lblBuildV.Text, "build month")
+        Check(frmAbout.lblDisclaimer.Text.StartsWith("DISCLAIMER:"), "disclaimer")
+        frmAbout.btnClose.PerformClick()
+        Check(frmMain.Enabled, "main window enabled again")
+    End Sub
+
 End Module

@@ -14,6 +14,8 @@ Module TestRunner
 
         Dim intPassed, intFailed As Integer
         My.Settings.Reset()
+        ' Mono's file dialogs complain when the desktop folder they start in is missing.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim typTests As New List(Of Type)
         For Each typ As Type In GetType(TestRunner).Assembly.GetTypes()
             If typ.Name.EndsWith("Tests") Then typTests.Add(typ)
@@ -34,7 +36,7 @@ Module TestRunner
                     Console.WriteLine("PASS " & typ.Name & "." & subTest.Name)
                 Catch ex As TargetInvocationException
                     intFailed += 1
-                    Console.WriteLine("FAIL " & typ.Name & "." & subTest.Name & ": " & ex.InnerException.ToString())
+                    Console.WriteLine("FAIL " & typ.Name & "." & subTest.Name & ": " & ex.InnerException.ToString() & vbLf & "  dialogs: " & String.Join(" / ", Messages))
                 Catch ex As Exception
                     intFailed += 1
                     Console.WriteLine("FAIL " & typ.Name & "." & subTest.Name & ": " & ex.Message)
