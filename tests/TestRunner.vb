@@ -46,9 +46,7 @@ Module TestRunner
         Next
 
         Console.WriteLine(intPassed & " passed, " & intFailed & " failed")
-        ' Ends at once: Mono's finalizers of the forms' drawing buffers can throw on a normal exit.
-        Environment.Exit(If(intFailed = 0, 0, 1))
-        Return 1
+        Return If(intFailed = 0, 0, 1)
 
     End Function
 

@@ -7,5 +7,9 @@ dotnet build "$top/src/mobilecustomizer.vbproj" -nologo -v q
 dotnet build "$top/tests/mobilecustomizer.tests.vbproj" -nologo -v q
 cd "$top/tests/bin/Debug/net48"
 export PATH="$top/stubs/bin:$PATH" MONO_IOMAP=all
-if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a mono mobilecustomizer.tests.exe; fi
-exec mono mobilecustomizer.tests.exe
+run="mono mobilecustomizer.tests.exe"
+[ -z "${DISPLAY:-}" ] && run="xvfb-run -a $run"
+log="$(mktemp)"
+$run 2>&1 | tee "$log" || true
+# The summary decides: Mono's forms can throw from their finalizers after it, on the way out.
+grep -Eq '^[0-9]+ passed, 0 failed$' "$log"
