@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Linq
 
 ''' <summary>Jobs 4 to 8 and 22: the Configuration screen, and the rules that it rests on.</summary>
 Module ConfigTests
