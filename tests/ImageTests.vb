@@ -155,7 +155,7 @@ Module ImageTests
     End Sub
 
     Public Sub EncodingWritesOwnPictureIntoArt()
-        CopySample(Here & "/dataxx/..")
+        CopySample(Here)
         IO.Directory.CreateDirectory(Here & "/dataxx/img")
         IO.File.Copy(Here & "/data/img/logo.art", Here & "/dataxx/img/logo.art")
         Dim strOwn As String = MakePicture(Here & "/work/own.png", 16, 8)
