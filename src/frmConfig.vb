@@ -8,13 +8,13 @@ Public Class frmConfig
         WriteXMLData(cboFiles.Text + ".xml")
     End Sub
 
-    Private Sub cboFiles_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFiles.GotFocus
+    Private Sub cboFiles_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFiles.GotFocus, cboFiles.DropDown
         gblnLoadC = True
     End Sub
 
     Private Sub cboFiles_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFiles.SelectedIndexChanged
-        ' Loading waits until the combo has had focus, so selection changes made before that load
-        ' nothing.
+        ' Loading waits until the combo has had focus or opened its list, so selection changes
+        ' made before that load nothing.
         If gblnLoadC = True Then
             loadConfigFiles(cboFiles.Text)
         End If

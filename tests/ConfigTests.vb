@@ -20,15 +20,25 @@ Module ConfigTests
             New Object() {frmConfig.dgrConfig, New DataGridViewCellMouseEventArgs(0, intRow, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))})
     End Sub
 
+    ''' <summary>Opens the combo's list and picks a file, as a user does.</summary>
+    Private Sub Choose(ByVal strFile As String)
+        frmConfig.cboFiles.DroppedDown = True
+        frmConfig.cboFiles.SelectedItem = strFile
+        Application.DoEvents()
+    End Sub
+
     Public Sub ChoosingAFileInTheComboFillsTheGrid()
         CopySample(Here & "/work")
         gstrPath = Here & "/work"
         loadCombo()
         Same("audio.ini,phone.ini", String.Join(",", frmConfig.cboFiles.Items.Cast(Of Object).Select(Function(o) o.ToString()).OrderBy(Function(o) o)), "combo lists the file names")
-        loadConfigFiles("phone.ini")
-        Application.DoEvents()
+        Choose("phone.ini")
         Same(9, frmConfig.dgrConfig.Rows.Count, "rows of phone.ini")
         Same("phone.ini", frmConfig.cboFiles.Text, "chosen file")
+        Answer(Press("OK"))
+        frmMain.mnuConfigSave.PerformClick()
+        Choose("audio.ini")
+        Same("[AUDIO]", frmConfig.dgrConfig.Item(0, 0).Value, "the next file chosen after a save")
     End Sub
 
     Public Sub ReadINIFillsTheGrid()
