@@ -69,7 +69,7 @@ Public Class frmIcons
                 ' 0, so such rows show the device's ART picture instead.
                 If Len(.Item(3, .SelectedRows.Item(0).Index).Value) > 0 Then
                     ' Is own picture set
-                    picPreview.ImageLocation = .Item(3, .SelectedRows.Item(0).Index).Value
+                    picPreview.ImageLocation = IO.Path.GetFullPath(.Item(3, .SelectedRows.Item(0).Index).Value)
                     ' WaitOnLoad is True on picPreview, so the file is loaded before this line and
                     ' Image is already set.
                     mImage = picPreview.Image
@@ -125,7 +125,7 @@ Public Class frmIcons
         Dim bmpFormat As ImageFormat = Imaging.ImageFormat.Png
 
         Try
-            strArray = Split(dgrFiles.Item(1, dgrFiles.SelectedRows.Item(0).Index).Value, "\")
+            strArray = Split(Replace(dgrFiles.Item(1, dgrFiles.SelectedRows.Item(0).Index).Value, "/", "\"), "\")
 
             With sfndLayout
                 .AddExtension = True
@@ -234,7 +234,7 @@ Public Class frmIcons
         Dim strArray() As String
 
         With dgrFiles
-            strArray = Split(.Item(1, dgrFiles.SelectedRows.Item(0).Index).Value, "\")
+            strArray = Split(Replace(.Item(1, dgrFiles.SelectedRows.Item(0).Index).Value, "/", "\"), "\")
         End With
 
         With sfndLayout

@@ -490,7 +490,7 @@ Public Class frmMain
             End Try
 
             strFile = sfdFile.FileName
-            strArt = Split(strFile, "\")
+            strArt = Split(Replace(strFile, "/", "\"), "\")
 
 
             ' An existing output file is deleted first, because the CopyFile after encoding is
@@ -524,7 +524,7 @@ Public Class frmMain
                     If mnuConfigSaved.Checked = True Then
 
                         For intA = 0 To strIni.Count - 1
-                            strTemp3 = Split(strIni(intA), "\")
+                            strTemp3 = Split(Replace(strIni(intA), "/", "\"), "\")
                             .CopyFile(strIni(intA), Application.StartupPath & "\dataxx\sys\mmi\" & strTemp3(UBound(strTemp3)), True)
                         Next
                     End If

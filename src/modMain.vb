@@ -402,9 +402,9 @@ Module modMain
                 .Rows.Add()
                 Try
                     .Item(1, i).Value = files(i).ToString
-                    ' Column 1 keeps the full path. Column 0 shows the path with the firmware root
-                    ' replaced by "...", and this text also forms the XML node names.
-                    .Item(0, i).Value = Replace(files(i).ToString, gstrPath, "...")
+                    ' Column 1 keeps the full path. Column 0 shows it with "\" separators and the
+                    ' firmware root replaced by "...", and this text also forms the XML node names.
+                    .Item(0, i).Value = Replace(Replace(files(i).ToString, "/", "\"), Replace(gstrPath, "/", "\"), "...")
                 Catch
                 End Try
             Next
@@ -464,7 +464,7 @@ Module modMain
 
         If Len(strThemeName) = 0 Then strThemeName = Application.StartupPath & "\output\MyTheme.theme.xml"
 
-        Dim strTheme As String() = Split(strThemeName, "\")
+        Dim strTheme As String() = Split(Replace(strThemeName, "/", "\"), "\")
         Dim strICOPath As String = ""
         Dim strICODir As String = ""
         Dim strICOName As String = strTheme(UBound(strTheme))
@@ -489,7 +489,7 @@ Module modMain
 
                     strICOPicCurrent = ""
                     strICODir = ""
-                    Dim strDir As String() = Split(frmIcons.dgrFiles.Item(3, j - 1).Value, "\")
+                    Dim strDir As String() = Split(Replace(frmIcons.dgrFiles.Item(3, j - 1).Value, "/", "\"), "\")
                     For y = 0 To UBound(strDir)
                         If strDir(y) = "data" Then intMaxData = y
                     Next
@@ -554,7 +554,7 @@ Module modMain
 
     Public Sub loadOWNPicSettings()
 
-        Dim strFileName As String() = Split(gstrFile, "\")
+        Dim strFileName As String() = Split(Replace(gstrFile, "/", "\"), "\")
         Dim strXMLNodes As String()
         Dim strDirName As String = ""
         ' Theme files store OWNPIC relative to their own folder, so that folder is prefixed. For
@@ -596,7 +596,7 @@ Module modMain
     ''' <summary>
     ''' Shortens a path to its last three segments behind "...": "C:\a\b\c.bmp" gives
     ''' "...\a\b\c.bmp" and "a\b.bmp" stays "a\b.bmp". Returns Nothing for an empty string. The path
-    ''' needs at least one backslash.
+    ''' needs at least one backslash or slash; "/" is read as "\".
     ''' </summary>
     Public Function returnShortFile(ByVal strFile As String) As String
 
@@ -605,7 +605,7 @@ Module modMain
 
         If Len(strFile) = 0 Then Return Nothing
 
-        Dim strTemp As String() = Split(strFile, "\")
+        Dim strTemp As String() = Split(Replace(strFile, "/", "\"), "\")
         intMode = 0
         If UBound(strTemp) > 1 Then
             intMode = 2
@@ -680,7 +680,7 @@ Module modMain
                         sPic = Mid(.Item(1, i).Value, InStr(.Item(1, i).Value, "data"), Len(.Item(1, i).Value) - InStr(.Item(1, i).Value, "data") - 3)
 
                         ' create ordner (strukture)
-                        Dim strFolder As String() = Split(sPic, "\")
+                        Dim strFolder As String() = Split(Replace(sPic, "/", "\"), "\")
                         Dim strTempFolder As String = ""
                         ' Creates every folder level except the last segment, which is the file
                         ' name.
@@ -695,7 +695,7 @@ Module modMain
                         ' empty .no_width_in_txt marker file and counts the file as skipped.
                         Try
                             frmMain.lblStatus.Text = " Saving of: " & sPic & "." & My.Settings.ImageFormat & " "
-                            bmpPic.Save(strFilePath & "\" & sPic & "." & My.Settings.ImageFormat, sFormat)
+                            bmpPic.Save(IO.Path.GetFullPath(strFilePath & "\" & sPic & "." & My.Settings.ImageFormat), sFormat)
                         Catch
                             ' no width.txt in output
                             My.Computer.FileSystem.WriteAllText(strFilePath & "\" & sPic & "." & My.Settings.ImageFormat & ".no_width_in_txt", String.Empty, False)
@@ -711,7 +711,7 @@ Module modMain
                         "Do you want to open output folder?" _
                         , MsgBoxStyle.Information Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
                         Dim p As New System.Diagnostics.ProcessStartInfo("explorer")
-                        p.Arguments = strFilePath
+                        p.Arguments = IO.Path.GetFullPath(strFilePath)
                         System.Diagnostics.Process.Start(p)
                     End If
 
@@ -798,7 +798,7 @@ Module modMain
     ''' </summary>
     Public Function getOwnImages(ByVal strFileName As String, Optional ByVal blnTransp As Boolean = False) As Boolean
 
-        Dim strTemp As String() = Split(strFileName, "\")
+        Dim strTemp As String() = Split(Replace(strFileName, "/", "\"), "\")
         Dim shortFile As String = ""
         Dim strDir As String = ""
         Dim strFriendlyName As String = ""
@@ -821,7 +821,7 @@ Module modMain
         If Len(rec(0)) > 0 Then
             ' import own image to produkt
             Dim strThemeDir As String = ""
-            Dim strFile As String() = Split(gstrFile, "\")
+            Dim strFile As String() = Split(Replace(gstrFile, "/", "\"), "\")
             If InStr(gstrFile, ".theme.xml") Then
                 For i = 0 To UBound(strFile) - 1
                     strThemeDir = strThemeDir & strFile(i) & "\"
@@ -829,7 +829,7 @@ Module modMain
             End If
             Console.WriteLine(strThemeDir & rec(0))
             If My.Computer.FileSystem.FileExists(strThemeDir & rec(0)) Then
-                Dim bmp As New Bitmap(strThemeDir & rec(0))
+                Dim bmp As New Bitmap(IO.Path.GetFullPath(strThemeDir & rec(0)))
                 Dim bytIMage As Byte() = returnRAWData(bmp, blnTransp)
 
                 My.Computer.FileSystem.WriteAllBytes(strFileName, bytIMage, False)

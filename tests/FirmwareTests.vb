@@ -52,7 +52,7 @@ Module FirmwareTests
         Check(Messages.Last().Contains("Firmware file has been created. 0 own picture(s)"), Messages.Last())
         Check(Not IO.Directory.Exists(Here & "/dataxx") And Not IO.Directory.Exists(Here & "/binxx"), "scratch copies removed")
 
-        Process.Start(New ProcessStartInfo("mono", "TC300EX.exe /DECODE /FILENAME=work/out.img /BIN=work/bin /DATA=work/data") With {.UseShellExecute = False, .WorkingDirectory = Here}).WaitForExit()
+        Decode("work/out.img", "work")
         Same(UnpackedFiles(Here & "/data"), UnpackedFiles(Here & "/work/data"), "data folder round trip")
         Same(UnpackedFiles(Here & "/bin"), UnpackedFiles(Here & "/work/bin"), "bin folder round trip")
     End Sub
@@ -66,6 +66,7 @@ Module FirmwareTests
         Same(gstrPath, My.Settings.INIPath, "stored")
         Same(2, frmConfig.cboFiles.Items.Count, "settings files listed")
         Same(3, frmIcons.dgrFiles.Rows.Count, "pictures listed")
+        Same("...data\img\extra.art", frmIcons.dgrFiles.Item(0, 0).Value, "shown without the firmware's folder")
     End Sub
 
 End Module

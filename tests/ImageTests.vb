@@ -8,10 +8,23 @@ Module ImageTests
         frmMain.btnCat2.PerformClick()
     End Sub
 
-    Private Sub SelectRow(ByVal strFile As String)
+    Private Function RowOf(ByVal strFile As String) As DataGridViewRow
         For Each rowFile As DataGridViewRow In frmIcons.dgrFiles.Rows
-            If rowFile.Cells(1).Value.ToString().EndsWith(strFile) Then frmIcons.dgrFiles.CurrentCell = rowFile.Cells(0)
+            If rowFile.Cells(1).Value.ToString().EndsWith(strFile) Then Return rowFile
         Next
+        Return Nothing
+    End Function
+
+    Private Function SelectRow(ByVal strFile As String) As DataGridViewRow
+        frmIcons.dgrFiles.CurrentCell = RowOf(strFile).Cells(0)
+        Return RowOf(strFile)
+    End Function
+
+    ''' <summary>Set own pic on the row of strFile, with the picture chosen in the file dialog.</summary>
+    Private Sub SetOwnPicture(ByVal strFile As String, ByVal strPicture As String)
+        SelectRow(strFile)
+        Answer(PickFile(strPicture))
+        frmIcons.btnPic.PerformClick()
     End Sub
 
     ''' <summary>A picture of the given size, blue, with a transparent black top-left pixel.</summary>
@@ -25,15 +38,6 @@ Module ImageTests
         End Using
         Return strFile
     End Function
-
-    ''' <summary>Grid rows as Windows gives them: backslash paths under the program's folder.</summary>
-    Private Sub FillRows(ByVal ParamArray strRows As String())
-        frmIcons.dgrFiles.Rows.Clear()
-        For Each strRow As String In strRows
-            Dim strCells As String() = Split(strRow, "|")
-            frmIcons.dgrFiles.Rows.Add("...\data\img\" & strCells(0), Here & "\data\img\" & strCells(0), "", strCells(1), strCells(2), strCells(3), "")
-        Next
-    End Sub
 
     Public Sub ImagesScreenListsAndPreviewsEveryArt()
         OpenImages()
@@ -74,13 +78,10 @@ Module ImageTests
         Check(Messages.Last().Contains("does not match size"), "refused: " & Messages.Last())
         Same("", frmIcons.dgrFiles.CurrentRow.Cells(3).Value & "", "nothing set")
 
-        ' Under Mono the dialog gives a "/" path, which returnShortFile cannot split, and the program
-        ' says "No correct image file!" after it has set the picture.
         Dim strOwn As String = MakePicture(Here & "/work/own.png", 16, 8)
-        Answer(PickFile(strOwn), Press("OK"))
-        frmIcons.btnPic.PerformClick()
-        Dialogs.Clear()
+        SetOwnPicture("logo.art", strOwn)
         Same(strOwn, frmIcons.dgrFiles.CurrentRow.Cells(3).Value, "own picture set")
+        Same("...\" & IO.Path.GetFileName(Here) & "\work\own.png", frmIcons.dgrFiles.CurrentRow.Cells(6).Value, "short name")
         Same(New Size(16, 8), frmIcons.picPreview.Image.Size, "own picture shown")
 
         frmIcons.btnUnset.PerformClick()
@@ -104,12 +105,10 @@ Module ImageTests
     Public Sub OwnPictureSavedAsArtData()
         OpenImages()
         Dim strOwn As String = MakePicture(Here & "/work/own.png", 16, 8)
+        SetOwnPicture("logo.art", strOwn)
         SelectRow("icon.art")
-        frmIcons.dgrFiles.CurrentRow.Cells(3).Value = strOwn
-        frmIcons.dgrFiles.CurrentRow.Cells(6).Value = "own.png"
-        SelectRow("logo.art")
         Check(frmIcons.btnAsART.Enabled = False, "no own picture, no ART data")
-        SelectRow("icon.art")
+        SelectRow("logo.art")
         Check(frmIcons.btnAsART.Enabled, "own picture can be saved as ART data")
         Answer(PickFile(Here & "/work/own.art"))
         frmIcons.btnAsART.PerformClick()
@@ -118,57 +117,69 @@ Module ImageTests
 
     Public Sub OwnProfileSavedAndOpened()
         OpenImages()
-        Dim strOwn As String = Here & "\work\own.png"
-        MakePicture(Here & "/work/own.png", 16, 8)
-        FillRows("icon.art|" & Here & "\work\gone.png|8|8", "logo.art|" & strOwn & "|16|8")
-        Answer(Press("OK"))
-        WriteXMLPicSetting(Here & "/work/own.xml")
-        FillRows("icon.art|||", "logo.art|||")
-        gstrFile = Here & "/work/own.xml"
-        loadOWNPicSettings()
-        With frmIcons.dgrFiles
-            Same("Size: 16x8", .Item(2, 1).Value, "status")
-            Same(strOwn, .Item(3, 1).Value, "own picture")
-            Same("16x8", .Item(4, 1).Value & "x" & .Item(5, 1).Value, "size")
-            Same("...\" & Here & "\work\own.png", .Item(6, 1).Value, "short name")
-            Same("File does not exist in theme: ...\" & Here & "\work\gone.png", .Item(2, 0).Value, "missing picture")
-            Same("", .Item(3, 0).Value, "missing picture not set")
+        Dim strOwn As String = MakePicture(Here & "/work/own.png", 16, 8)
+        SetOwnPicture("icon.art", MakePicture(Here & "/work/gone.png", 8, 8))
+        SetOwnPicture("logo.art", strOwn)
+        Answer(PickFile(Here & "/work/own.xml"), Press("OK"))
+        frmMain.mnuPicSave.PerformClick()
+        IO.File.Delete(Here & "/work/gone.png")
+
+        OpenImages()
+        Answer(PickFile(Here & "/work/own.xml"))
+        frmMain.mnuPicLoad.PerformClick()
+        With RowOf("logo.art")
+            Same("Size: 16x8", .Cells(2).Value, "status")
+            Same(strOwn, .Cells(3).Value, "own picture")
+            Same("16x8", .Cells(4).Value & "x" & .Cells(5).Value, "size")
+            Same("...\" & IO.Path.GetFileName(Here) & "\work\own.png", .Cells(6).Value, "short name")
+        End With
+        With RowOf("icon.art")
+            Same("File does not exist in theme: ...\" & IO.Path.GetFileName(Here) & "\work\gone.png", .Cells(2).Value, "missing picture")
+            Same("", .Cells(3).Value, "missing picture not set")
         End With
     End Sub
 
     Public Sub ThemeCopiesItsPicturesBesideIt()
         OpenImages()
         IO.Directory.CreateDirectory(Here & "/work/pics/data/img")
-        MakePicture(Here & "/work/pics/data/img/own.png", 16, 8)
-        FillRows("logo.art|" & Here & "\work\pics\data\img\own.png|16|8")
-        Answer(Press("OK"))
-        WriteXMLTheme(Here & "\output\My.Theme.theme.xml")
+        SetOwnPicture("logo.art", MakePicture(Here & "/work/pics/data/img/own.png", 16, 8))
+        Answer(PickFile(Here & "/output/My.Theme.theme.xml"), Press("OK"))
+        frmMain.mnuPicSave.PerformClick()
         Check(IO.File.Exists(Here & "/output/MyTheme/data/img/own.png"), "picture copied into the theme folder")
         Dim xmlTheme As New Xml.XmlDocument
         xmlTheme.Load(Here & "/output/My.Theme.theme.xml")
         Same("MyTheme\data\img\own.png", xmlTheme.SelectSingleNode("/OWN_PICS/DATAIMGLOGOART/@OWNPIC").Value, "path relative to the theme")
 
-        FillRows("logo.art|||")
-        gstrFile = Here & "\output\My.Theme.theme.xml"
-        loadOWNPicSettings()
-        Same(Here & "\output\MyTheme\data\img\own.png", frmIcons.dgrFiles.Item(3, 0).Value, "theme picture found")
+        OpenImages()
+        Answer(PickFile(Here & "/output/My.Theme.theme.xml"))
+        frmMain.mnuPicLoad.PerformClick()
+        SelectRow("icon.art")
+        Same(Replace(Here, "/", "\") & "\output\MyTheme\data\img\own.png", SelectRow("logo.art").Cells(3).Value, "theme picture found")
+        Same(New Size(16, 8), frmIcons.picPreview.Image.Size, "theme picture shown")
     End Sub
 
-    Public Sub EncodingWritesOwnPictureIntoArt()
+    Public Sub EncodingPutsOwnPicturesAndSavedSettingsIn()
         CopySample(Here)
-        IO.Directory.CreateDirectory(Here & "/dataxx/img")
-        IO.File.Copy(Here & "/data/img/logo.art", Here & "/dataxx/img/logo.art")
+        IO.File.WriteAllText(Here & "/output/phone.ini", "Saved=1" & vbCrLf)
         Dim strOwn As String = MakePicture(Here & "/work/own.png", 16, 8)
         IO.File.WriteAllText(Here & "/work/own.xml", "<OWN_PICS><DATAIMGLOGOART OWNPIC=""" & strOwn & """ SIZE_W=""16"" SIZE_H=""8"" /></OWN_PICS>")
         gstrFile = Here & "/work/own.xml"
+        frmMain.mnuUseTrans.Checked = True
+        Answer(PickFile(Here & "/work/out.img"), Press("Yes"), Press("OK"))
+        frmMain.mnuEncode.PerformClick()
+        Check(Messages.Last().Contains("1 own picture(s)"), Messages.Last())
 
-        Check(getOwnImages(Here & "\dataxx\img\logo.art", True), "own picture found")
-        Dim bytArt As Byte() = IO.File.ReadAllBytes(Here & "/dataxx/img/logo.art")
+        Decode("work/out.img", "work")
+        Same("Saved=1" & vbCrLf, IO.File.ReadAllText(Here & "/work/data/sys/mmi/phone.ini"), "saved settings file put in")
+        Dim bytArt As Byte() = IO.File.ReadAllBytes(Here & "/work/data/img/logo.art")
         Check(bytArt.SequenceEqual(returnRAWData(New Bitmap(strOwn), True)), "own picture written as ART")
         Same("FF,FF,1F,00", String.Join(",", bytArt.Take(4).Select(Function(b) Hex(b).PadLeft(2, "0"c))), "transparent pixel white, then blue")
-        Check(getOwnImages(Here & "\dataxx\img\logo.art", False), "again, without white as transparent")
+
+        IO.Directory.CreateDirectory(Here & "/dataxx/img")
+        IO.File.Copy(Here & "/data/img/logo.art", Here & "/dataxx/img/logo.art")
+        Check(getOwnImages(Here & "/dataxx/img/logo.art", False), "again, without white as transparent")
         Same(0, IO.File.ReadAllBytes(Here & "/dataxx/img/logo.art")(0), "transparent pixel keeps its own colour")
-        Check(Not getOwnImages(Here & "\dataxx\img\icon.art", True), "no entry, nothing written")
+        Check(Not getOwnImages(Here & "/dataxx/img/icon.art", True), "no entry, nothing written")
     End Sub
 
     Public Sub ReturnShortFileKeepsTheLastThreeParts()
@@ -179,17 +190,16 @@ Module ImageTests
 
     Public Sub ConvertAllArtFilesCountsTheSkippedOnes()
         OpenImages()
-        FillRows("extra.art|||", "icon.art|||", "logo.art|||")
         My.Settings.ImageFormat = "png"
         Answer(Press("OK"), Press("Yes"))
-        convertARTTo()
+        frmMain.mnuConvertARTTo.PerformClick()
         Check(Messages.Last().Contains("Skipped files because of missing entry in width.txt: 1"), Messages.Last())
         Check(IO.File.Exists(Here & "/SAMPLE_01/data/img/extra.png.no_width_in_txt"), "marker for the skipped picture")
         Check(Not IO.File.Exists(Here & "/SAMPLE_01/data/img/logo.png.no_width_in_txt"), "no marker for a converted picture")
-        ' Under Mono, GDI+ saves the converted pictures under their backslash names beside the folder.
-        For Each strJunk As String In IO.Directory.GetFiles(Here & "/..")
-            If IO.Path.GetFileName(strJunk).StartsWith(IO.Path.GetFileName(Here) & "\") Then IO.File.Delete(strJunk)
-        Next
+        Using img As Image = Image.FromFile(Here & "/SAMPLE_01/data/img/logo.png")
+            Same(Imaging.ImageFormat.Png.Guid, img.RawFormat.Guid, "format")
+            Same(New Size(16, 8), img.Size, "size")
+        End Using
     End Sub
 
     Public Sub AutomaticSavingOptionsStorePathAndFormat()

@@ -76,6 +76,11 @@ Module TestRunner
         My.Computer.FileSystem.CopyDirectory(Here & "/../../../../sample/bin", strTarget & "/bin", True)
     End Sub
 
+    ''' <summary>Unpacks an image with the TC300EX stand-in into bin and data under strFolder.</summary>
+    Public Sub Decode(ByVal strImage As String, ByVal strFolder As String)
+        Process.Start(New ProcessStartInfo("mono", "TC300EX.exe /DECODE /FILENAME=" & strImage & " /BIN=" & strFolder & "/bin /DATA=" & strFolder & "/data") With {.UseShellExecute = False, .WorkingDirectory = Here}).WaitForExit()
+    End Sub
+
     Public ReadOnly Property SampleImage() As String
         Get
             Return IO.Path.GetFullPath(Here & "/../../../../sample/sample.img")
