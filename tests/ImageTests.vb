@@ -16,8 +16,9 @@ Module ImageTests
     End Function
 
     Private Function SelectRow(ByVal strFile As String) As DataGridViewRow
-        frmIcons.dgrFiles.CurrentCell = RowOf(strFile).Cells(0)
-        Return RowOf(strFile)
+        Dim rowFile As DataGridViewRow = RowOf(strFile)
+        frmIcons.dgrFiles.CurrentCell = rowFile.Cells(0)
+        Return rowFile
     End Function
 
     ''' <summary>Set own pic on the row of strFile, with the picture chosen in the file dialog.</summary>
