@@ -121,10 +121,11 @@ Public Class frmIcons
     Private Sub btnSaveART_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveART.Click
         ' Save ART data as png, etc.
         Dim sfndLayout As New SaveFileDialog, strArray() As String, strArtFile As String = dgrFiles.Item(1, dgrFiles.SelectedRows.Item(0).Index).Value
-        Dim bmpResize As New Bitmap(returnARTImage(strArtFile, True, False))
+        Dim bmpResize As Bitmap
         Dim bmpFormat As ImageFormat = Imaging.ImageFormat.Png
 
         Try
+            bmpResize = New Bitmap(returnARTImage(strArtFile, True, False))
             strArray = Split(Replace(dgrFiles.Item(1, dgrFiles.SelectedRows.Item(0).Index).Value, "/", "\"), "\")
 
             With sfndLayout
@@ -154,6 +155,8 @@ Public Class frmIcons
                     bmpResize.Save(sfndLayout.FileName, bmpFormat)
                     picPreview.Image = bmpResize
                 Else
+                    bmpResize.Dispose()
+                    sfndLayout.Dispose()
                     dgrFiles.Focus()
                     Exit Sub ' SaveFileDialog cancel
                 End If
@@ -203,14 +206,14 @@ Public Class frmIcons
                     .Item(3, dgrFiles.SelectedRows.Item(0).Index).Value = opfdgLayout.FileName
                     .Item(6, dgrFiles.SelectedRows.Item(0).Index).Value = returnShortFile(opfdgLayout.FileName)
 
+                    btnUnset.Enabled = True
                 Else
                     MsgBox("Your image does not match size of original image." & vbCrLf & "Please select another one or resize it to: " & .Item(4, dgrFiles.SelectedRows.Item(0).Index).Value & "x" & .Item(5, dgrFiles.SelectedRows.Item(0).Index).Value, MsgBoxStyle.Critical)
+                    imgNewImage.Dispose()
                 End If
 
                 .Focus()
             End With
-
-            btnUnset.Enabled = True
         Catch
             MsgBox("No correct image file!", MsgBoxStyle.Critical)
         End Try
@@ -252,12 +255,15 @@ Public Class frmIcons
                 My.Computer.FileSystem.WriteAllBytes(.FileName, returnRAWData(bmpImage, False), False)
 
             Else
+                sfndLayout.Dispose()
                 dgrFiles.Focus()
                 Exit Sub ' SaveFileDialog cancel
             End If
         End With
 
         dgrFiles.Focus()
+
+        sfndLayout.Dispose()
     End Sub
 #End Region
 End Class

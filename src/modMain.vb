@@ -380,7 +380,7 @@ Module modMain
 
     Public Function fillFileGrid()
 
-        Return My.Computer.FileSystem.GetFiles(gstrPath, -1, ".art")
+        Return My.Computer.FileSystem.GetFiles(gstrPath, FileIO.SearchOption.SearchAllSubDirectories, "*.art")
 
     End Function
 
@@ -489,6 +489,7 @@ Module modMain
 
                     strICOPicCurrent = ""
                     strICODir = ""
+                    intMaxData = 0
                     Dim strDir As String() = Split(Replace(frmIcons.dgrFiles.Item(3, j - 1).Value, "/", "\"), "\")
                     For y = 0 To UBound(strDir)
                         If strDir(y) = "data" Then intMaxData = y
@@ -696,6 +697,7 @@ Module modMain
                         Try
                             frmMain.lblStatus.Text = " Saving of: " & sPic & "." & My.Settings.ImageFormat & " "
                             bmpPic.Save(IO.Path.GetFullPath(strFilePath & "\" & sPic & "." & My.Settings.ImageFormat), sFormat)
+                            bmpPic.Dispose()
                         Catch
                             ' no width.txt in output
                             My.Computer.FileSystem.WriteAllText(strFilePath & "\" & sPic & "." & My.Settings.ImageFormat & ".no_width_in_txt", String.Empty, False)

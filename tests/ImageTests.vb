@@ -53,6 +53,7 @@ Module ImageTests
             Same("Size: 16x8", frmIcons.lblStatus.Text, "status under the preview")
             Same(New Size(16, 8), frmIcons.picPreview.Image.Size, "preview")
         End With
+        Same(3, fillFileGrid().Count, "fillFileGrid finds every .art")
     End Sub
 
     Public Sub ArtPicturesDecodeAndEncodeBothWays()
@@ -101,6 +102,10 @@ Module ImageTests
                 Same(New Size(16, 8), img.Size, strFormat & " size")
             End Using
         Next
+        SelectRow("extra.art")
+        Answer(Press("OK"))
+        frmIcons.btnSaveART.PerformClick()
+        Check(Messages.Last().Contains("Please select an image before"), "no ART picture without a width: " & Messages.Last())
     End Sub
 
     Public Sub OwnPictureSavedAsArtData()
@@ -143,20 +148,22 @@ Module ImageTests
     Public Sub ThemeCopiesItsPicturesBesideIt()
         OpenImages()
         IO.Directory.CreateDirectory(Here & "/work/pics/data/img")
-        SetOwnPicture("logo.art", MakePicture(Here & "/work/pics/data/img/own.png", 16, 8))
+        SetOwnPicture("icon.art", MakePicture(Here & "/work/pics/data/img/own.png", 8, 8))
+        SetOwnPicture("logo.art", MakePicture(Here & "/work/own.png", 16, 8))
         Answer(PickFile(Here & "/output/My.Theme.theme.xml"), Press("OK"))
         frmMain.mnuPicSave.PerformClick()
         Check(IO.File.Exists(Here & "/output/MyTheme/data/img/own.png"), "picture copied into the theme folder")
+        Check(IO.File.Exists(Here & "/output/MyTheme" & Here & "/work/own.png"), "a later picture outside a data folder copied with its whole path")
         Dim xmlTheme As New Xml.XmlDocument
         xmlTheme.Load(Here & "/output/My.Theme.theme.xml")
-        Same("MyTheme\data\img\own.png", xmlTheme.SelectSingleNode("/OWN_PICS/DATAIMGLOGOART/@OWNPIC").Value, "path relative to the theme")
+        Same("MyTheme\data\img\own.png", xmlTheme.SelectSingleNode("/OWN_PICS/DATAIMGICONART/@OWNPIC").Value, "path relative to the theme")
 
         OpenImages()
         Answer(PickFile(Here & "/output/My.Theme.theme.xml"))
         frmMain.mnuPicLoad.PerformClick()
-        SelectRow("icon.art")
-        Same(Replace(Here, "/", "\") & "\output\MyTheme\data\img\own.png", SelectRow("logo.art").Cells(3).Value, "theme picture found")
-        Same(New Size(16, 8), frmIcons.picPreview.Image.Size, "theme picture shown")
+        Same("Size: 16x8", SelectRow("logo.art").Cells(2).Value, "later theme picture found")
+        Same(Replace(Here, "/", "\") & "\output\MyTheme\data\img\own.png", SelectRow("icon.art").Cells(3).Value, "theme picture found")
+        Same(New Size(8, 8), frmIcons.picPreview.Image.Size, "theme picture shown")
     End Sub
 
     Public Sub EncodingPutsOwnPicturesAndSavedSettingsIn()
