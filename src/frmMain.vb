@@ -216,6 +216,7 @@ Public Class frmMain
 
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 My.Settings.ImagePath = .SelectedPath
+                My.Settings.Save()
 
                 Me.mnuImageAs.Enabled = True
                 Me.mnuAsBMP.Enabled = True
@@ -361,10 +362,10 @@ Public Class frmMain
             infFile = FileVersionInfo.GetVersionInfo(gstrTC300)
 
             Try
-                ' Dots are removed and the rest is read as one number. For example, "0.09.0004"
-                ' becomes 90004, which passes, and "0.09.0003" becomes 90003, which is rejected. A
-                ' missing or non-numeric version throws and lands in the Catch.
-                If CLng(Replace(infFile.FileVersion.ToString, ".", "")) < 90004 Then
+                ' The version is compared part by part. For example, "0.09.0004" and "1.0.0.0" pass,
+                ' and "0.09.0003" is rejected. A missing or non-numeric version throws and lands in
+                ' the Catch.
+                If New Version(infFile.FileVersion) < New Version("0.09.0004") Then
                     MsgBox("TC300EX in version 0.09.0004 or higher is needed!", MsgBoxStyle.Critical)
                     gstrTC300 = ""
                 End If
@@ -374,15 +375,15 @@ Public Class frmMain
                 gstrTC300 = ""
             End Try
             ' The path is stored even after it has been cleared, so an empty value is saved and
-            ' the menus stay disabled on the next start.
+            ' the menus are disabled now and on the next start.
             My.Settings.TC300Path = gstrTC300
             My.Settings.Save()
 
-            Me.mnuConfig.Enabled = True
+            Me.mnuConfig.Enabled = Len(gstrTC300) > 0
             Me.mnuImage.Enabled = False
-            Me.mnuDecode.Enabled = True
-            Me.mnuEncode.Enabled = True
-            Me.tstrMain.Enabled = True
+            Me.mnuDecode.Enabled = Len(gstrTC300) > 0
+            Me.mnuEncode.Enabled = Len(gstrTC300) > 0
+            Me.tstrMain.Enabled = Len(gstrTC300) > 0
         End If
         ofdFile.Dispose()
         ofdFile = Nothing
@@ -464,6 +465,7 @@ Public Class frmMain
         Dim strBin() As String = {}
         Dim blnAsk As Boolean = False
         Dim intOwnCount As Integer = 0
+        Dim strError As String = ""
         Dim sfdFile As New SaveFileDialog()
 
         With sfdFile
@@ -541,7 +543,9 @@ Public Class frmMain
                         Next
                     End If
                 End With
-            Catch
+            Catch ex As Exception
+                ' Without its input the tool is not started.
+                strError = ex.Message
             End Try
 
             Dim proEncode As New Process
@@ -553,14 +557,16 @@ Public Class frmMain
                 ' The tool gets only the bare file name and writes it into the startup folder. For
                 ' example, D:\out\fw.img becomes /FILENAME=fw.img, and the result is later copied
                 ' to D:\out.
-                .Arguments = "/ENCODE /FILENAME=" & strArt(UBound(strArt)) & " /BIN=binxx /DATA=dataxx"
+                .Arguments = "/ENCODE /FILENAME=""" & strArt(UBound(strArt)) & """ /BIN=binxx /DATA=dataxx"
             End With
 
-            proEncode.Start()
-            While proEncode.HasExited = False
-                Application.DoEvents()
-                progBar()
-            End While
+            If Len(strError) = 0 Then
+                proEncode.Start()
+                While proEncode.HasExited = False
+                    Application.DoEvents()
+                    progBar()
+                End While
+            End If
 
             proEncode = Nothing
 
@@ -575,15 +581,21 @@ Public Class frmMain
                         .DeleteDirectory(Application.StartupPath & "\dataxx", FileIO.DeleteDirectoryOption.DeleteAllContents)
 
                     ' The built file is copied to the chosen path and then deleted from the
-                    ' startup folder.
+                    ' startup folder. Where the chosen path is that file itself, the copy throws
+                    ' and the file stays.
                     .CopyFile(Application.StartupPath & "\" & strArt(UBound(strArt)), strFile)
                     .DeleteFile(Application.StartupPath & "\" & strArt(UBound(strArt)), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
 
                 End With
-            Catch
+            Catch ex As Exception
+                If Len(strError) = 0 And Not My.Computer.FileSystem.FileExists(strFile) Then strError = ex.Message
             End Try
 
-            MsgBox("Firmware file has been created. " & intOwnCount & " own picture(s) have been included." & vbNewLine & "Using at own risk; please note that you can damage your mobile!", MsgBoxStyle.Exclamation)
+            If Len(strError) > 0 Then
+                MsgBox("Firmware file could not be created: " & strError, MsgBoxStyle.Critical)
+            Else
+                MsgBox("Firmware file has been created. " & intOwnCount & " own picture(s) have been included." & vbNewLine & "Using at own risk; please note that you can damage your mobile!", MsgBoxStyle.Exclamation)
+            End If
 
             ' After encoding, the configuration view is loaded again as a new instance, because
             ' the old one was disposed above.

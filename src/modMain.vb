@@ -740,12 +740,14 @@ Module modMain
     ''' <summary>
     ''' Keeps the non-zero bytes of block1.bin as characters (the last byte is not read) and returns
     ''' the text from the 8th character up to ".img". Example: "abcdefgV1.img" gives "V1". ".img"
-    ''' must occur at position 8 or later, or Mid gets a negative length and throws.
+    ''' must occur at position 8 or later, or Mid gets a negative length and throws. Before any decode,
+    ''' with no block1.bin, the version is empty.
     ''' </summary>
     Public Function getImageVersion() As String
 
         Dim sError As String = ""
 
+        If Not My.Computer.FileSystem.FileExists(Application.StartupPath & "\bin\block1.bin") Then Return sError
         Dim bytContent() As Byte = My.Computer.FileSystem.ReadAllBytes(Application.StartupPath & "\bin\block1.bin")
         Dim i As Long
         For i = 0 To UBound(bytContent) - 1

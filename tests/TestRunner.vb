@@ -59,7 +59,7 @@ Module TestRunner
 
     ''' <summary>Removes what a test may leave beside the program and resets the module state.</summary>
     Public Sub Clean()
-        For Each strDir As String In {"data", "bin", "dataxx", "binxx", "output", "work", "SAMPLE_01"}
+        For Each strDir As String In {"data", "bin", "dataxx", "binxx", "output", "work", "SAMPLE_01", "out.img"}
             If IO.Directory.Exists(Here & "/" & strDir) Then IO.Directory.Delete(Here & "/" & strDir, True)
         Next
         IO.Directory.CreateDirectory(Here & "/output")
@@ -78,7 +78,7 @@ Module TestRunner
 
     ''' <summary>Unpacks an image with the TC300EX stand-in into bin and data under strFolder.</summary>
     Public Sub Decode(ByVal strImage As String, ByVal strFolder As String)
-        Process.Start(New ProcessStartInfo("mono", "TC300EX.exe /DECODE /FILENAME=" & strImage & " /BIN=" & strFolder & "/bin /DATA=" & strFolder & "/data") With {.UseShellExecute = False, .WorkingDirectory = Here}).WaitForExit()
+        Process.Start(New ProcessStartInfo("mono", "TC300EX.exe /DECODE /FILENAME=""" & strImage & """ /BIN=" & strFolder & "/bin /DATA=" & strFolder & "/data") With {.UseShellExecute = False, .WorkingDirectory = Here}).WaitForExit()
     End Sub
 
     Public ReadOnly Property SampleImage() As String
