@@ -32,12 +32,12 @@ Public Class frmConfig
                 If (InStr(.Item(0, .CurrentCellAddress.Y).Value, "Colour") Or InStr(.Item(0, .CurrentCellAddress.Y).Value, "cale")) Then
                     ' Values of two characters or fewer skip the picker and are left unchanged.
                     If (Len(.Item(1, .CurrentCellAddress.Y).Value) > 2) Then
-                        Dim dblColor() As Integer = HEXtoRGB(.Item(1, .CurrentCellAddress.Y).Value)
+                        Dim intColor() As Integer = HEXtoRGB(.Item(1, .CurrentCellAddress.Y).Value)
 
                         With frmMain.dlgColor
                             ' Alpha is forced to 255, so the dialog always starts opaque.
-                            .Color = Color.FromArgb(255, dblColor(0), dblColor(1), dblColor(2))
-                            .CustomColors(0) = RGB(dblColor(0), dblColor(1), dblColor(2))
+                            .Color = Color.FromArgb(255, intColor(0), intColor(1), intColor(2))
+                            .CustomColors(0) = RGB(intColor(0), intColor(1), intColor(2))
                             .FullOpen = True
                             .AllowFullOpen = True
                             .ShowDialog()
@@ -48,11 +48,11 @@ Public Class frmConfig
 
                         ' Each channel is padded to two hex digits behind a fixed "00", so red 5,
                         ' green 255, blue 16 is stored as "0005FF10".
-                        .Item(1, .CurrentCellAddress.Y).Value = "00" & changeToHTML(Hex(frmMain.dlgColor.Color.R.ToString)) & changeToHTML(Hex(frmMain.dlgColor.Color.G.ToString)) & changeToHTML(Hex(frmMain.dlgColor.Color.B.ToString))
-                        dblColor = HEXtoRGB(.Item(1, .CurrentCellAddress.Y).Value)
+                        .Item(1, .CurrentCellAddress.Y).Value = "00" & changeToHTML(Hex(frmMain.dlgColor.Color.R)) & changeToHTML(Hex(frmMain.dlgColor.Color.G)) & changeToHTML(Hex(frmMain.dlgColor.Color.B))
+                        intColor = HEXtoRGB(.Item(1, .CurrentCellAddress.Y).Value)
 
                         'Convert ARGB to RGB  & locate & change color
-                        .Item(3, .CurrentCellAddress.Y).Style.BackColor = Color.FromArgb(255, dblColor(0), dblColor(1), dblColor(2))
+                        .Item(3, .CurrentCellAddress.Y).Style.BackColor = Color.FromArgb(255, intColor(0), intColor(1), intColor(2))
 
                         Me.dgrConfig.Refresh()
                         ' Resetting keeps this entry's color out of the next time the dialog

@@ -56,8 +56,8 @@ Module modMain
     ''' </summary>
     Public Function HEXtoRGB(ByVal strHex As String) As Integer()
 
-        Dim s, i As Long
-        Dim intRed(2) As Integer
+        Dim s As Long
+        Dim intRGB(2) As Integer
         Dim r As Integer = 0
         Dim strChar As String = ""
 
@@ -66,7 +66,7 @@ Module modMain
             strChar = Mid(strHex, s + 3, 2)
             If Len(strChar) > 0 Then
                 dTemp = Convert.ToByte(strChar, 16)
-                intRed(r) = dTemp
+                intRGB(r) = dTemp
                 r = r + 1
             End If
             ' Together with the Next increment this moves s by two, one pair per pass.
@@ -74,7 +74,7 @@ Module modMain
             If r > 2 Then Exit For
         Next
 
-        Return intRed
+        Return intRGB
 
     End Function
 
@@ -129,7 +129,6 @@ Module modMain
                         ' digits, so "4142" gives "AB".
                         strTemp = Mid(strValue, 1)
                         Dim dTemp As Byte
-                        Dim i As Long
                         For s = 0 To Len(strValue)
                             strValue = Mid(strTemp, s + 1, 2)
                             If Len(strValue) > 0 Then
@@ -166,7 +165,6 @@ Module modMain
         Dim sra As New System.IO.StreamReader(strFile)
         Dim s As String = "abc"
         Dim intCount As Integer = 0
-        Dim i As Long = 0
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -219,7 +217,6 @@ Module modMain
                         End If
                     End If
                     frmMain.lblStatus.Text = "Please wait - read value " & "[" & intCount & "] ..."
-                    i += 1
                 Loop
             Catch
                 ' Failed to write file to table
@@ -351,10 +348,7 @@ Module modMain
     Public Sub writeINI(ByVal strFile As String)
 
         Dim sContents As String = ""
-        Dim strKey As String = ""
         Dim strValue As String = ""
-
-        strFile = strFile
 
         With frmConfig.dgrConfig
             For j = 1 To .Rows.Count
@@ -745,20 +739,20 @@ Module modMain
     ''' </summary>
     Public Function getImageVersion() As String
 
-        Dim sError As String = ""
+        Dim strVersion As String = ""
 
-        If Not My.Computer.FileSystem.FileExists(Application.StartupPath & "\bin\block1.bin") Then Return sError
+        If Not My.Computer.FileSystem.FileExists(Application.StartupPath & "\bin\block1.bin") Then Return strVersion
         Dim bytContent() As Byte = My.Computer.FileSystem.ReadAllBytes(Application.StartupPath & "\bin\block1.bin")
         Dim i As Long
         For i = 0 To UBound(bytContent) - 1
             If bytContent(i) > 0 Then
-                sError = sError & Chr(bytContent(i).ToString)
+                strVersion = strVersion & Chr(bytContent(i))
             End If
         Next
-        If Len(sError) > 0 Then
-            sError = Mid(sError, 8, InStr(sError, ".img") - 8)
+        If Len(strVersion) > 0 Then
+            strVersion = Mid(strVersion, 8, InStr(strVersion, ".img") - 8)
         End If
-        Return sError
+        Return strVersion
 
     End Function
 
