@@ -239,9 +239,6 @@ Public Class frmMain
         Me.Refresh()
         Dim ofdFile As New OpenFileDialog
         Dim strImage As String
-        Dim strFile() As String
-        Dim strFilePath As String
-        Dim intA As Integer
         Dim proDecode As Process
 
         With ofdFile
@@ -264,14 +261,6 @@ Public Class frmMain
                 End Try
                 Application.UseWaitCursor = True
                 Me.tstrMain.Enabled = False
-                strFile = Split(ofdFile.FileName, "\")
-                strFilePath = ""
-
-                ' This gives the folder of the chosen file with a trailing backslash. For example,
-                ' C:\fw\a.img gives C:\fw\.
-                For intA = 0 To UBound(strFile) - 1
-                    strFilePath &= strFile(intA) & "\"
-                Next
 
                 ' The image is copied under a fixed name next to the tool, so the relative
                 ' /FILENAME argument resolves against WorkingDirectory. Any older copy is
@@ -443,9 +432,8 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuEncode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEncode.Click
-        ' Len is converted to a string here and compared as a number, so this is true only when no
-        ' profile or theme was loaded or saved.
-        If Trim(Len(gstrFile)) = 0 Then
+        ' True only when no profile or theme was loaded or saved.
+        If Len(gstrFile) = 0 Then
             If MsgBox("You did not select an image theme or profile file or you did not save your own image settings." & vbNewLine & "Do you want to use only the standard firmware images?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2) = MsgBoxResult.No Then Exit Sub
         End If
 
@@ -458,11 +446,8 @@ Public Class frmMain
     Private Sub encodeIMG()
         Me.Refresh()
 
-        Dim strTemp As String = Environ("TEMP")
         Dim strFile As String = ""
-        Dim strFilePath As String = ""
         Dim strArt() As String = {}
-        Dim strBin() As String = {}
         Dim blnAsk As Boolean = False
         Dim intOwnCount As Integer = 0
         Dim strError As String = ""
@@ -500,12 +485,7 @@ Public Class frmMain
             If My.Computer.FileSystem.FileExists(strFile) Then _
                 My.Computer.FileSystem.DeleteFile(strFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
 
-            Dim strTemp2() As String = Split(strFile, "\")
             Dim intA As Integer
-
-            For intA = 0 To UBound(strTemp2) - 1
-                strFilePath &= strTemp2(intA) & "\"
-            Next
 
             Try
                 With My.Computer.FileSystem
