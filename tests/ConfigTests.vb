@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>Jobs 4 to 8 and 22: the Configuration screen, and the rules that it rests on.</summary>
+''' <summary>The Configuration screen, and the rules that it rests on.</summary>
 Module ConfigTests
 
     Private ReadOnly strMMI As String = Here & "/work/data/sys/mmi/"

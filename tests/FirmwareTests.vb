@@ -1,4 +1,4 @@
-''' <summary>Jobs 2, 3, 18 and 20: the tool's path, decoding and encoding with the TC300EX stand-in.</summary>
+''' <summary>The tool's path, decoding and encoding with the TC300EX stand-in.</summary>
 Module FirmwareTests
 
     Private Function UnpackedFiles(ByVal strFolder As String) As String

@@ -1,4 +1,4 @@
-''' <summary>Jobs 9 to 17: the Images screen, own pictures, profiles, themes and ART conversion.</summary>
+''' <summary>The Images screen, own pictures, profiles, themes and ART conversion.</summary>
 Module ImageTests
 
     ''' <summary>Decoded sample beside the program and a fresh Images screen, as the toolbar opens it.</summary>

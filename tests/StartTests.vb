@@ -1,4 +1,4 @@
-''' <summary>Job 1, start, and job 21, end.</summary>
+''' <summary>Starting behind the disclaimer, the About window and ending.</summary>
 Module StartTests
 
     Public Sub DisclaimerOkOpensConfigurationScreen()
@@ -39,7 +39,6 @@ Module StartTests
         Return 3
     End Function
 
-    ''' <summary>Job 19.</summary>
     Public Sub AboutShowsVersionAndGivesTheMainWindowBack()
         frmMain.mnuAbout.PerformClick()
         Check(frmAbout.Visible And Not frmMain.Enabled, "About shown over a disabled main window")
