@@ -121,11 +121,11 @@ Public Class frmIcons
     Private Sub btnSaveART_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveART.Click
         ' Save ART data as png, etc.
         Dim sfndLayout As New SaveFileDialog, strArray() As String, strArtFile As String = dgrFiles.Item(1, dgrFiles.SelectedRows.Item(0).Index).Value
-        Dim bmpResize As Bitmap
+        Dim bmpArt As Bitmap
         Dim bmpFormat As ImageFormat = Imaging.ImageFormat.Png
 
         Try
-            bmpResize = New Bitmap(returnARTImage(strArtFile, True, False))
+            bmpArt = New Bitmap(returnARTImage(strArtFile, True, False))
             strArray = Split(Replace(dgrFiles.Item(1, dgrFiles.SelectedRows.Item(0).Index).Value, "/", "\"), "\")
 
             With sfndLayout
@@ -152,10 +152,10 @@ Public Class frmIcons
                     End Select
 
                     ' Save bitmap and show it
-                    bmpResize.Save(sfndLayout.FileName, bmpFormat)
-                    picPreview.Image = bmpResize
+                    bmpArt.Save(sfndLayout.FileName, bmpFormat)
+                    picPreview.Image = bmpArt
                 Else
-                    bmpResize.Dispose()
+                    bmpArt.Dispose()
                     sfndLayout.Dispose()
                     dgrFiles.Focus()
                     Exit Sub ' SaveFileDialog cancel
